@@ -219,6 +219,7 @@ Module FindPort
                 Sleep(100)
                 ' DoEvents keeps the form's messages and timer ticks running. This loop ends only
                 ' once tmrFindPort.Enabled is cleared, which tmrFindPort_Handler does first thing.
+                .tmrFindPort.Enabled = True
                 While (.tmrFindPort.Enabled)
                     Application.DoEvents()
                 End While
@@ -302,7 +303,7 @@ Err_Renamed:
 
 
     Private Sub ListDevices_Click()
-        Dim ss As String
+        Dim ss As String = ""
         ' The device count is only logged. The calls below always describe the device at index 0.
         ftstatus = FT_GetNumDevices(lngnumDevs, ss, FT_LIST_BY_NUMBER_ONLY)
         If ftstatus <> FT_OK Then

@@ -31,6 +31,7 @@
 	Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
 	Public WithEvents replytmr As System.Windows.Forms.Timer
 	Public WithEvents Command1 As System.Windows.Forms.Button
+	Public WithEvents cmdOpen As System.Windows.Forms.Button
 	Public WithEvents LoggerList As System.Windows.Forms.ListBox
 	Public WithEvents txtokcnt As System.Windows.Forms.TextBox
 	Public WithEvents txtnokcnt As System.Windows.Forms.TextBox
@@ -90,6 +91,7 @@
 		Me._M_FPBaud_1 = New System.Windows.Forms.ToolStripMenuItem()
 		Me.replytmr = New System.Windows.Forms.Timer(Me.components)
 		Me.Command1 = New System.Windows.Forms.Button()
+		Me.cmdOpen = New System.Windows.Forms.Button()
 		Me.LoggerList = New System.Windows.Forms.ListBox()
 		Me.txtokcnt = New System.Windows.Forms.TextBox()
 		Me.txtnokcnt = New System.Windows.Forms.TextBox()
@@ -269,6 +271,14 @@
 		Me.Command1.TabIndex = 25
 		Me.Command1.Text = "DoALL"
 		Me.Command1.UseVisualStyleBackColor = False
+		'
+		'cmdOpen
+		'
+		Me.cmdOpen.Location = New System.Drawing.Point(464, 560)
+		Me.cmdOpen.Name = "cmdOpen"
+		Me.cmdOpen.Size = New System.Drawing.Size(97, 33)
+		Me.cmdOpen.TabIndex = 28
+		Me.cmdOpen.Text = "Convert BIN"
 		'
 		'LoggerList
 		'
@@ -599,6 +609,7 @@
 		Me.ClientSize = New System.Drawing.Size(681, 687)
 		Me.Controls.Add(Me.cmdGetErrorLog)
 		Me.Controls.Add(Me.Command1)
+		Me.Controls.Add(Me.cmdOpen)
 		Me.Controls.Add(Me.LoggerList)
 		Me.Controls.Add(Me.txtokcnt)
 		Me.Controls.Add(Me.txtnokcnt)

@@ -8,7 +8,7 @@ Partial Friend Class Fm_Bootload
 	Inherits System.Windows.Forms.Form
 	
 
-	Private Sub cmdOpen_Click()
+	Private Sub cmdOpen_Click() Handles cmdOpen.Click
 		ImportHEX.ImportHEXFile(MYFILENAME)
 		MsgBox("Conversion Completed", MsgBoxStyle.Exclamation)
 	End Sub

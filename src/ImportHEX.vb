@@ -90,7 +90,7 @@ Function Dec2Hex(ByRef MyInteger As Object, ByRef MyWidth As Object) As String
 
     tmp = Hex(j)
     If Len(tmp) > i Then
-        Dec2Hex = Mid(tmp, Len(tmp) - i, i)
+        Dec2Hex = Mid(tmp, Len(tmp) - i + 1, i)
     Else
         While Len(tmp) <> i
             tmp = "0" & tmp
