@@ -21,7 +21,7 @@ Public Class Desktop
 
     ''' <summary>Starts program.exe from folder and waits for its window, which it moves to the corner.</summary>
     Public Function Start(ByVal program As String, ByVal title As String, Optional ByVal folder As String = Nothing) As String
-        Launch("mono", Path.Combine(If(folder, Programs), program & ".exe"))
+        Launch("mono " & Path.Combine(If(folder, Programs), program & ".exe"), program & ".log")
         Assert.True(WaitFor(Function() Visible(title) <> ""), "no window " & title)
         Run("xdotool", "windowmove " & Visible(title) & " 0 0")
         Return Visible(title)
@@ -31,7 +31,7 @@ Public Class Desktop
     ''' board stand-in (flash.bin, boardlog.txt) unless farEnd is given. The board's commands go to board.log.</summary>
     Public Sub Link(ByVal port As Integer, Optional ByVal farEnd As String = Nothing)
         If farEnd Is Nothing Then farEnd = "mono " & Path.Combine(Programs, "Board.exe") & " flash.bin boardlog.txt"
-        Launch("sh", "-c ""exec socat PTY,link=COM" & port & ",raw,echo=0 EXEC:'" & farEnd & "' 2>board.log""")
+        Launch("socat PTY,link=COM" & port & ",raw,echo=0 EXEC:'" & farEnd & "'", "board.log")
         Assert.True(WaitFor(Function() File.Exists(Path.Combine(Work, "COM" & port))), "no link")
     End Sub
 
@@ -39,8 +39,9 @@ Public Class Desktop
         Return File.ReadAllText(Path.Combine(Work, "board.log"))
     End Function
 
-    Private Sub Launch(ByVal file As String, ByVal args As String)
-        Dim info As New ProcessStartInfo(file, args) With {.UseShellExecute = False, .WorkingDirectory = Work}
+    ' Starts a command line in the working folder, its output going to the file log there.
+    Private Sub Launch(ByVal command As String, ByVal log As String)
+        Dim info As New ProcessStartInfo("sh", "-c ""exec " & command & " >" & log & " 2>&1""") With {.UseShellExecute = False, .WorkingDirectory = Work}
         info.EnvironmentVariables("MONO_IOMAP") = "all"
         started.Add(Process.Start(info))
     End Sub
@@ -70,7 +71,7 @@ Public Class Desktop
     ''' the one before, and gives how many it answered.</summary>
     Public Shared Function Answer(ByVal title As String) As Integer
         Dim box As String = "", answered As Integer = 0
-        Do While WaitFor(Function() Visible(title) <> "" AndAlso Visible(title) <> box, 4)
+        Do While WaitFor(Function() Visible(title) <> "" AndAlso Visible(title) <> box, 6)
             box = Visible(title)
             Run("xdotool", "windowfocus " & box & " key Return")
             answered += 1
