@@ -27,9 +27,13 @@ Public Class ProgramTests
         Next
         If bin IsNot Nothing Then File.WriteAllBytes(Path.Combine(d.Work, "ARM1768_100.bin"), bin)
         Dim w As String = d.Start(UPGRADER, "FWU V100 MB", d.Work)
-        ' The convert button sits in the part of the form that the compact layout hides.
+        ' The convert button sits in the part of the form that the compact layout hides; a click made
+        ' before the form has taken its new size is lost.
         Desktop.Run("xdotool", "windowsize " & w & " 700 720")
-        Desktop.Click("Convert BIN")
+        For tries As Integer = 1 To 3
+            Desktop.Click("Convert BIN")
+            If Desktop.WaitFor(Function() Desktop.Visible(UPGRADER) <> "", 5) Then Exit For
+        Next
         Return Desktop.Answer(UPGRADER)
     End Function
 
