@@ -129,5 +129,14 @@ Public Class ProgramTests
             Assert.Equal(records, lines.SkipWhile(Function(l) Not l.StartsWith("Date;Time;")).Skip(2).Take(2))
             Assert.Equal("", File.ReadAllText(Path.Combine(d.Work, "boardlog.txt")))
         End Using
+        Using d As New Desktop
+            ' A board without records: no "#" arrives, and the count stays 0.
+            d.Link(5)
+            d.Start(READER, "ERRORLOG READER V100")
+            Desktop.Click("GET ERROR LOG")
+            Dim errlog As String = Path.Combine(d.Work, "C:", "errlog.txt")
+            Assert.True(Desktop.WaitFor(Function() File.Exists(errlog) AndAlso Desktop.Colour("GET ERROR LOG") = GREEN))
+            Assert.Contains("Records: 0", File.ReadAllLines(errlog))
+        End Using
     End Sub
 End Class
