@@ -8,17 +8,16 @@ Public Class InProcessTests
 
     <Fact>
     Public Sub DoAllListsTheAdapterAndItsComPort()
-        Dim work As String = Path.Combine(Path.GetTempPath(), "fwu" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(work)
-        File.WriteAllText(Path.Combine(work, "COM7"), "")
-        Dim before As String = Environment.CurrentDirectory
-        Environment.CurrentDirectory = work
-        Try
-            FWU_1768.FindPort.DoALL()
-        Finally
-            Environment.CurrentDirectory = before
-            Directory.Delete(work, True)
-        End Try
+        Using d As New Desktop
+            File.WriteAllText(Path.Combine(d.Work, "COM7"), "")
+            Dim before As String = Environment.CurrentDirectory
+            Environment.CurrentDirectory = d.Work
+            Try
+                FWU_1768.FindPort.DoALL()
+            Finally
+                Environment.CurrentDirectory = before
+            End Try
+        End Using
         Dim list As List(Of String) = FWU_1768.My.MyProject.Forms.Fm_Bootload.LoggerList.Items.Cast(Of String)().ToList()
         Assert.Equal({"Number of devices=1", "Open OK", "Com=7", "Closed OK"}, list.Where(Function(l) Not l.StartsWith("Device Description") AndAlso Not l.StartsWith("Serial Number")))
         Assert.Contains(list, Function(l) l.StartsWith("Device Description USB Serial Port COM7"))

@@ -113,30 +113,31 @@ Public Class ProgramTests
         End Using
     End Sub
 
+    ' Starts the reader with the board on COM5, presses GET ERROR LOG (after checking "Erase Error log
+    ' after reading" when eraseLog) and gives the lines of the errlog.txt it wrote.
+    Private Function GetErrorLog(ByVal d As Desktop, ByVal eraseLog As Boolean) As String()
+        d.Link(5)
+        d.Start(READER, "ERRORLOG READER V100")
+        If eraseLog Then Desktop.Click("Erase Error log after reading")
+        Desktop.Click("GET ERROR LOG")
+        Dim errlog As String = Path.Combine(d.Work, "C:", "errlog.txt")
+        Assert.True(Desktop.WaitFor(Function() File.Exists(errlog) AndAlso Desktop.Colour("GET ERROR LOG") = GREEN))
+        Return File.ReadAllLines(errlog)
+    End Function
+
     <Fact>
     Public Sub GetErrorLogWritesTheBoardsRecordsAndErasesItsLog()
         Using d As New Desktop
             Dim records() As String = {"01-12-2026;10:00:01;3000;1.2;25;0.9;22;40;12;0;Overtemp", "02-12-2026;11:30:00;0;0.0;20;0.9;21;35;0;1;No flow"}
             File.WriteAllLines(Path.Combine(d.Work, "boardlog.txt"), records)
-            d.Link(5)
-            d.Start(READER, "ERRORLOG READER V100")
-            Desktop.Click("Erase Error log after reading")
-            Desktop.Click("GET ERROR LOG")
-            Dim errlog As String = Path.Combine(d.Work, "C:", "errlog.txt")
-            Assert.True(Desktop.WaitFor(Function() File.Exists(errlog) AndAlso Desktop.Colour("GET ERROR LOG") = GREEN))
-            Dim lines() As String = File.ReadAllLines(errlog)
+            Dim lines() As String = GetErrorLog(d, True)
             Assert.Contains("Records: 2", lines)
             Assert.Equal(records, lines.SkipWhile(Function(l) Not l.StartsWith("Date;Time;")).Skip(2).Take(2))
             Assert.Equal("", File.ReadAllText(Path.Combine(d.Work, "boardlog.txt")))
         End Using
         Using d As New Desktop
             ' A board without records: no "#" arrives, and the count stays 0.
-            d.Link(5)
-            d.Start(READER, "ERRORLOG READER V100")
-            Desktop.Click("GET ERROR LOG")
-            Dim errlog As String = Path.Combine(d.Work, "C:", "errlog.txt")
-            Assert.True(Desktop.WaitFor(Function() File.Exists(errlog) AndAlso Desktop.Colour("GET ERROR LOG") = GREEN))
-            Assert.Contains("Records: 0", File.ReadAllLines(errlog))
+            Assert.Contains("Records: 0", GetErrorLog(d, False))
         End Using
     End Sub
 End Class
