@@ -179,9 +179,10 @@ Module FindPort
     Private Declare Function agGetAddressForObject Lib "apigid32.dll" Alias "agGetAddressForObject" (ByRef object_Renamed As Object) As Integer
 
     Public Function NewGetPortNum() As Short
-        ' The version string is cleared so a value from an earlier search is not reported for this
-        ' one.
+        ' The version string and the port number are cleared so a value from an earlier search is
+        ' not reported for this one.
         btlswid = ""
+        ComPortNumber = 0
         With Fm_Bootload
             ' Any run-time error from here on jumps to Err_Renamed, which closes MSComm1 and
             ' returns 0.
@@ -199,8 +200,8 @@ Module FindPort
             Call DoALL()
             Sleep(50)
             Call DoALL()
-            ' ComPortNumber holds whatever the last COM_Click wrote. Zero means no port was found,
-            ' and the function returns 0 without touching MSComm1.
+            ' ComPortNumber holds what a COM_Click of this search last wrote, or 0 when none did.
+            ' Zero means no port was found, and the function returns 0 without touching MSComm1.
             If ComPortNumber = 0 Then NewGetPortNum = 0 : Exit Function
 
             'Start looking for bootcipper bootloader
@@ -255,10 +256,9 @@ Err_Renamed:
         ' Only replies of 8 to 10 characters are parsed. Anything shorter or longer leaves btlswid
         ' empty.
         If irdlen Then Exit Sub
-        ' Encoding.Unicode (UTF-16, little-endian) gives two bytes per character, so ll(n) is byte
-        ' n of that stream, not character n of rd. An 8-character reply gives 16 bytes, so every
-        ' index used below is in range.
-        ll = System.Text.ASCIIEncoding.Unicode.GetBytes(rd)
+        ' ISO-8859-1 gives one byte per character, each character's own code, so ll(n) is character
+        ' n of rd. An 8-character reply gives 8 bytes, so every index used below is in range.
+        ll = System.Text.Encoding.GetEncoding("ISO-8859-1").GetBytes(rd)
         ' VB And on Booleans does not short-circuit, so all three comparisons run. The reply
         ' counts as a bootloader answer only when all three hold.
         irdlen = (ll(0) = &HF) And (ll(1) = &HF) And (ll(7) = 4)

@@ -9,8 +9,7 @@ Partial Friend Class Fm_Bootload
 	
 
 	Private Sub cmdOpen_Click() Handles cmdOpen.Click
-		ImportHEX.ImportHEXFile(MYFILENAME)
-		MsgBox("Conversion Completed", MsgBoxStyle.Exclamation)
+		If ImportHEX.ImportHEXFile(MYFILENAME) = 0 Then MsgBox("Conversion Completed", MsgBoxStyle.Exclamation)
 	End Sub
 	
 	

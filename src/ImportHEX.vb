@@ -77,6 +77,11 @@ Function ImportHEXFile(ByRef InHEXFile As String) As Short
 
 EXCEPTION:
     MsgBox("ERROR! " & Err.Description & Str(i) & Str(fn))
+    ' An error skips the closes above, so both files are closed here; tf is the text file only once
+    ' CreateTextFile has worked. A nonzero result tells the caller that the conversion failed.
+    FileClose(fn)
+    If TypeName(tf) = "TextStream" Then tf.Close()
+    ImportHEXFile = -1
 End Function
 
 ''' <summary>

@@ -56,8 +56,8 @@ Public Class ProgramTests
     <Fact>
     Public Sub ConversionReportsAMissingFirmwareFile()
         Using d As New Desktop
-            ' The file name, the error, then "Conversion Completed".
-            Assert.Equal(3, Convert(d, Nothing))
+            ' The file name, then the error, and no "Conversion Completed".
+            Assert.Equal(2, Convert(d, Nothing))
         End Using
     End Sub
 
