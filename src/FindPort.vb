@@ -201,8 +201,9 @@ Module FindPort
             Sleep(50)
             Call DoALL()
             ' ComPortNumber holds what a COM_Click of this search last wrote, or 0 when none did.
-            ' Zero means no port was found, and the function returns 0 without touching MSComm1.
-            If ComPortNumber = 0 Then NewGetPortNum = 0 : Exit Function
+            ' Zero means no port was found: Err_Renamed closes a port still open from an earlier
+            ' search, and the function returns 0.
+            If ComPortNumber = 0 Then GoTo Err_Renamed
 
             'Start looking for bootcipper bootloader
             .MSComm1.Settings = "115200,N,8,1"
