@@ -193,14 +193,14 @@ GetErrorLog:
 			pgbGetLog.Width = VB6.TwipsToPixelsX(2655)
 			chkLoadFactoryDefaults.Enabled = False
 			chkLoadFactoryDefaults.CheckState = System.Windows.Forms.CheckState.Unchecked
-			apptype = 2
+			apptype = ERRLOGAPP
 			Me.Text = "ERRORLOG READER " & VERSION & BETAVER
 			pgbPGM.Visible = False
 		Else
 			Me.Height = VB6.TwipsToPixelsY(2200)
 			Me.Width = VB6.TwipsToPixelsX(3600)
 			cmdGetErrorLog.Visible = False
-			apptype = 1
+			apptype = FWUAPP
 			Label2.Visible = False
 			lblSWID.Visible = False
 			Text = APPCAPT
