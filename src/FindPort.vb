@@ -176,7 +176,7 @@ Module FindPort
     Public Declare Function CreateThread Lib "kernel32" Alias "CreateThread" (ByRef lpThreadAttributes As Long, ByVal dwStackSize As Integer, ByVal lpStartAddress As Integer, ByRef lpParameter As Long, ByVal dwCreationFlags As Integer, ByRef lpThreadID As Integer) As Integer
     Public Declare Function TerminateThread Lib "kernel32" Alias "TerminateThread" (ByVal hThread As Integer, ByVal dwExitCode As Integer) As Integer
     Public Declare Function CloseHandle Lib "kernel32" Alias "CloseHandle" (ByVal hObject As Integer) As Integer
-    Private Declare Function agGetAddressForObject Lib "apigid32.dll" Alias "agGetAddressForObject" (ByRef object_Renamed As Object) As Integer
+    Private Declare Function agGetAddressForObject Lib "apigid32.dll" Alias "agGetAddressForObject" (ByRef obj As Object) As Integer
 
     Public Function NewGetPortNum() As Short
         ' The version string and the port number are cleared so a value from an earlier search is
@@ -184,9 +184,9 @@ Module FindPort
         btlswid = ""
         ComPortNumber = 0
         With Fm_Bootload
-            ' Any run-time error from here on jumps to Err_Renamed, which closes MSComm1 and
+            ' Any run-time error from here on jumps to NotFound, which closes MSComm1 and
             ' returns 0.
-            On Error GoTo Err_Renamed
+            On Error GoTo NotFound
             Fm_Bootload.LoggerList.Items.Clear()
             'Find com port num with some VB5 code and the FTD2xxDLL
             Call DoALL()
@@ -201,9 +201,9 @@ Module FindPort
             Sleep(50)
             Call DoALL()
             ' ComPortNumber holds what a COM_Click of this search last wrote, or 0 when none did.
-            ' Zero means no port was found: Err_Renamed closes a port still open from an earlier
+            ' Zero means no port was found: NotFound closes a port still open from an earlier
             ' search, and the function returns 0.
-            If ComPortNumber = 0 Then GoTo Err_Renamed
+            If ComPortNumber = 0 Then GoTo NotFound
 
             'Start looking for bootcipper bootloader
             .MSComm1.Settings = "115200,N,8,1"
@@ -231,7 +231,7 @@ Module FindPort
                 Exit Function
             End If
         End With
-Err_Renamed:
+NotFound:
         ' The port is closed only if it is open. A failure before or after opening therefore never
         ' leaves MSComm1 holding the port.
         If Fm_Bootload.MSComm1.PortOpen Then

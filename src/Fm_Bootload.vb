@@ -159,7 +159,7 @@ GetErrorLog:
 	End Sub
 	
 	Private Sub Fm_Bootload_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-		On Error GoTo Error_Renamed
+		On Error GoTo ErrorHandler
 		
 		MYNAME = "ARM1768"
 		' The version parts are joined without separators, e.g. 1.2.3 gives "V123" and APPNAME
@@ -207,7 +207,7 @@ GetErrorLog:
 		End If
 		
 		Exit Sub
-Error_Renamed: 
+ErrorHandler: 
 		Err.Clear()
 	End Sub
 	
