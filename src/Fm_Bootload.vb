@@ -23,9 +23,6 @@ Partial Friend Class Fm_Bootload
 	End Sub
 	
 	Private Sub cmdUpgrade_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdUpgrade.Click
-		Dim comstate As String
-		Dim AppState As Short
-		Dim lastplain As Short
 		Dim cmd As String
 		Dim i As Short
 		
