@@ -73,7 +73,7 @@ Module FindPort
     Public Const FT_EVENT_MODEM_STATUS As Short = 2
     ' .... Local Constants
     Private Const WAIT_ABANDONED As Integer = &H80
-    Private Const WAIT_FAILD As Integer = &HFFFFFFFF
+    Private Const WAIT_FAILED As Integer = &HFFFFFFFF
     Private Const WAIT_OBJECT_0 As Integer = &H0
     Private Const WAIT_TIMEOUT As Integer = &H102
 

@@ -76,7 +76,7 @@ Module Language
     End Sub
 
     Public Sub TxHex(ByRef xx As Byte) 'Converts a byte in hex format and transmits
-        Dim hiByte As Object, lobyte As Byte
+        Dim hiByte As Byte, lobyte As Byte
         ' Extract high nibble
         ' convert to ASCII
         hiByte = xx \ 16 + 48
