@@ -1,4 +1,4 @@
-''' <summary>The jobs of both programs, run as their users run them (see Desktop).</summary>
+''' <summary>What both programs do, run as their users run them (see Desktop).</summary>
 Public Class ProgramTests
     Const UPGRADER As String = "FWU_V100_MB"
     Const READER As String = "FWU1768"
